@@ -68,9 +68,9 @@ Public Class AdvanceFrom
     ''' </summary>
     Private Sub AdvanceFrom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         flag = False
-        My.Computer.Registry.CurrentUser.CreateSubKey("Software\soldenia")
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor")
         regkey = Registry.CurrentUser
-        regkey = regkey.OpenSubKey("Software\soldenia\", True)
+        regkey = regkey.OpenSubKey("Software\SampleVendor\", True)
         con1 = CStr(regkey.GetValue("ConString1"))
         con2 = CStr(regkey.GetValue("ConString2"))
     End Sub

@@ -46,6 +46,8 @@ Public Class CompLevel
     End Sub
 
     Private Sub CompLevel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' The designer checks the level before GroupBox1 holds its buttons: read it again now.
+        rdo60_CheckedChanged(GroupBox1, EventArgs.Empty)
         ' Creating the key first means OpenSubKey below finds a key even on first run. If the
         ' values are missing, Con1 and Con2 are Nothing and the connection fails into the server
         ' dialog.
