@@ -37,7 +37,7 @@ Public Class TdsServer
                             Send(s, Reply(data, type = &H3))
                     End Select
                 Loop
-            Catch ex As IOException
+            Catch ex As Exception ' the client hung up
             End Try
         End Using
     End Sub
