@@ -37,7 +37,7 @@ Public Class TdsServer
                             Send(s, Reply(data, type = &H3))
                     End Select
                 Loop
-            Catch ex As Exception ' the client hung up
+            Catch ex As Exception ' the client hung up or sent what this stand-in can't read
             End Try
         End Using
     End Sub
