@@ -67,29 +67,32 @@ Public Class SqlServerStub
         ElseIf m.Groups("update").Success Then
             If AllowUpdates = 0 Then Throw New Exception("Ad hoc updates to system catalogs are not allowed.")
             Dim name = Param(params, m.Groups("name").Value)
-            If Not Databases.ContainsKey(name) Then Return 0
-            Console.WriteLine(name & ": status " & Databases(name).Status & " -> " & m.Groups("status").Value)
-            Databases(name).Status = CInt(m.Groups("status").Value)
+            Dim db As SysDatabase = Nothing
+            If Not Databases.TryGetValue(name, db) Then Return 0
+            Console.WriteLine(name & ": status " & db.Status & " -> " & m.Groups("status").Value)
+            db.Status = CInt(m.Groups("status").Value)
             Return 1
         ElseIf m.Groups("dbcc").Success Then
             Dim name = m.Groups("db").Value.Replace("''", "'")
-            If Find(name).Status <> 32768 Then Throw New Exception("Database '" & name & "' must be in emergency mode (status 32768) to rebuild its log.")
-            Databases(name).LogFile = m.Groups("log").Value.Replace("''", "'")
-            Console.WriteLine(name & ": log file " & Databases(name).LogFile)
+            Dim db = Find(name)
+            If db.Status <> 32768 Then Throw New Exception("Database '" & name & "' must be in emergency mode (status 32768) to rebuild its log.")
+            db.LogFile = m.Groups("log").Value.Replace("''", "'")
+            Console.WriteLine(name & ": log file " & db.LogFile)
         Else
             Dim name = Param(params, m.Groups("dbname").Value)
             Dim level = Param(params, m.Groups("level").Value)
-            Find(name)
+            Dim db = Find(name)
             If Array.IndexOf({"60", "65", "70", "80", "90", "100"}, level) < 0 Then Throw New Exception("Valid values of database compatibility level are 60, 65, 70, 80, 90 or 100, not '" & level & "'.")
-            Console.WriteLine(name & ": compatibility level " & Databases(name).Level & " -> " & level)
-            Databases(name).Level = CInt(level)
+            Console.WriteLine(name & ": compatibility level " & db.Level & " -> " & level)
+            db.Level = CInt(level)
         End If
         Return 0
     End Function
 
     Private Function Find(ByVal name As String) As SysDatabase
-        If Not Databases.ContainsKey(name) Then Throw New Exception("Database '" & name & "' does not exist.")
-        Return Databases(name)
+        Dim db As SysDatabase = Nothing
+        If Not Databases.TryGetValue(name, db) Then Throw New Exception("Database '" & name & "' does not exist.")
+        Return db
     End Function
 
     Private Shared Function Param(ByVal params As Dictionary(Of String, String), ByVal name As String) As String
