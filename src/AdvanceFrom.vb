@@ -39,6 +39,7 @@ Public Class AdvanceFrom
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        conn.Close()
     End Sub
 
     ''' <summary>
@@ -60,6 +61,7 @@ Public Class AdvanceFrom
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        conn.Close()
     End Sub
 
     ''' <summary>
@@ -68,11 +70,12 @@ Public Class AdvanceFrom
     ''' </summary>
     Private Sub AdvanceFrom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         flag = False
-        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor")
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor").Close()
         regkey = Registry.CurrentUser
         regkey = regkey.OpenSubKey("Software\SampleVendor\", True)
         con1 = CStr(regkey.GetValue("ConString1"))
         con2 = CStr(regkey.GetValue("ConString2"))
+        regkey.Close()
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
@@ -99,6 +102,7 @@ Public Class AdvanceFrom
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        conn.Close()
     End Sub
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
@@ -117,6 +121,7 @@ Public Class AdvanceFrom
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        conn.Close()
     End Sub
 
     Private Sub btnEnSysUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnEnSysUpdates.Click
@@ -135,6 +140,7 @@ Public Class AdvanceFrom
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        conn.Close()
     End Sub
 
     Private Sub btnDsSysUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDsSysUpdates.Click
@@ -156,5 +162,6 @@ Public Class AdvanceFrom
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        conn.Close()
     End Sub
 End Class

@@ -51,7 +51,6 @@ Partial Class CompLevel
         'rdo2005
         '
         Me.rdo2005.AutoSize = True
-        Me.rdo2005.Checked = True
         Me.rdo2005.Location = New System.Drawing.Point(14, 12)
         Me.rdo2005.Name = "rdo2005"
         Me.rdo2005.Size = New System.Drawing.Size(110, 17)
@@ -181,6 +180,7 @@ Partial Class CompLevel
         Me.Controls.Add(Me.Button3)
         Me.Controls.Add(Me.rdo2008)
         Me.Controls.Add(Me.rdo2005)
+        Me.rdo2005.Checked = True
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
         Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
         Me.MaximizeBox = False

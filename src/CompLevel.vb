@@ -30,6 +30,7 @@ Public Class CompLevel
         Catch ex As Exception
             MsgBox(ex.Message)
             Server.ShowDialog()
+            Exit Sub
         End Try
         '-----------Update the Level---------
         Dim cmdcmt As New SqlCommand("EXEC sp_dbcmptlevel @dbname, @level", con_Server)
@@ -43,15 +44,14 @@ Public Class CompLevel
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try
+        con_Server.Close()
     End Sub
 
     Private Sub CompLevel_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        ' The designer checks the level before GroupBox1 holds its buttons: read it again now.
-        rdo60_CheckedChanged(GroupBox1, EventArgs.Empty)
         ' Creating the key first means OpenSubKey below finds a key even on first run. If the
         ' values are missing, Con1 and Con2 are Nothing and the connection fails into the server
         ' dialog.
-        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor")
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor").Close()
 
         Dim tempkey As Microsoft.Win32.RegistryKey = Registry.CurrentUser
         regkey = tempkey.OpenSubKey("Software\SampleVendor\", True)
@@ -59,6 +59,7 @@ Public Class CompLevel
         'Serversetting
         Con1 = regkey.GetValue("ConString1") 'reading Constring1 from the registry - sql server is running at different port no
         Con2 = regkey.GetValue("ConString2") 'reading Constring2 from the registry - sql server is running at different port no
+        regkey.Close()
         Dim con_Server As New SqlConnection
         Try  'Connection Opening
             If con_Server.State = ConnectionState.Closed Then 'checking  whether the connection is closed, if it is closed, then open it
@@ -69,6 +70,7 @@ Public Class CompLevel
             MsgBox(ex.Message)
             Server.ShowDialog()
         End Try
+        con_Server.Close()
     End Sub
 
     Private Sub rdo2005_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdo2005.CheckedChanged

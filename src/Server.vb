@@ -7,7 +7,7 @@ Imports Microsoft.Win32
 Public Class Server
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSave.Click
-        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor")
+        My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor").Close()
         ' The same path as CompLevel and AdvanceFrom open, so that they see the new values at once.
         Dim regkey As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\SampleVendor\", True)
         regkey.SetValue("ConString1", "Data Source=" & txtServer.Text & ";Initial Catalog=")
