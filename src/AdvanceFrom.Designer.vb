@@ -26,9 +26,9 @@ Partial Class AdvanceFrom
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(AdvanceFrom))
         Me.RichTextBox1 = New System.Windows.Forms.RichTextBox
         Me.btnEmergency = New System.Windows.Forms.Button
-        Me.Button1 = New System.Windows.Forms.Button
+        Me.btnCreateDbRecover = New System.Windows.Forms.Button
         Me.btnRebuildLogFile = New System.Windows.Forms.Button
-        Me.Button2 = New System.Windows.Forms.Button
+        Me.btnFinalize = New System.Windows.Forms.Button
         Me.btnEnSysUpdates = New System.Windows.Forms.Button
         Me.btnDsSysUpdates = New System.Windows.Forms.Button
         Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
@@ -58,14 +58,14 @@ Partial Class AdvanceFrom
                 "ame’")
         Me.btnEmergency.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnCreateDbRecover
         '
-        Me.Button1.Location = New System.Drawing.Point(116, 335)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(116, 23)
-        Me.Button1.TabIndex = 2
-        Me.Button1.Text = "13. Create dbrecover"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnCreateDbRecover.Location = New System.Drawing.Point(116, 335)
+        Me.btnCreateDbRecover.Name = "btnCreateDbRecover"
+        Me.btnCreateDbRecover.Size = New System.Drawing.Size(116, 23)
+        Me.btnCreateDbRecover.TabIndex = 2
+        Me.btnCreateDbRecover.Text = "13. Create dbrecover"
+        Me.btnCreateDbRecover.UseVisualStyleBackColor = True
         '
         'btnRebuildLogFile
         '
@@ -78,16 +78,16 @@ Partial Class AdvanceFrom
         Me.ToolTip1.SetToolTip(Me.btnRebuildLogFile, "Used Query: -" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "DBCC rebuild_log (‘your database name’, ‘new log filename with path’)")
         Me.btnRebuildLogFile.UseVisualStyleBackColor = True
         '
-        'Button2
+        'btnFinalize
         '
-        Me.Button2.Location = New System.Drawing.Point(346, 335)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(116, 23)
-        Me.Button2.TabIndex = 4
-        Me.Button2.Text = "15. Finalize"
-        Me.ToolTip1.SetToolTip(Me.Button2, "Used Query: -" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "use master" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "go" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "update sysdatabases" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "set status=0 where name=’" & _
+        Me.btnFinalize.Location = New System.Drawing.Point(346, 335)
+        Me.btnFinalize.Name = "btnFinalize"
+        Me.btnFinalize.Size = New System.Drawing.Size(116, 23)
+        Me.btnFinalize.TabIndex = 4
+        Me.btnFinalize.Text = "15. Finalize"
+        Me.ToolTip1.SetToolTip(Me.btnFinalize, "Used Query: -" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "use master" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "go" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "update sysdatabases" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "set status=0 where name=’" & _
                 "your database name’" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "go")
-        Me.Button2.UseVisualStyleBackColor = True
+        Me.btnFinalize.UseVisualStyleBackColor = True
         '
         'btnEnSysUpdates
         '
@@ -118,9 +118,9 @@ Partial Class AdvanceFrom
         Me.ClientSize = New System.Drawing.Size(463, 381)
         Me.Controls.Add(Me.btnDsSysUpdates)
         Me.Controls.Add(Me.btnEnSysUpdates)
-        Me.Controls.Add(Me.Button2)
+        Me.Controls.Add(Me.btnFinalize)
         Me.Controls.Add(Me.btnRebuildLogFile)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnCreateDbRecover)
         Me.Controls.Add(Me.btnEmergency)
         Me.Controls.Add(Me.RichTextBox1)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.Fixed3D
@@ -135,9 +135,9 @@ Partial Class AdvanceFrom
     End Sub
     Friend WithEvents RichTextBox1 As System.Windows.Forms.RichTextBox
     Friend WithEvents btnEmergency As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnCreateDbRecover As System.Windows.Forms.Button
     Friend WithEvents btnRebuildLogFile As System.Windows.Forms.Button
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents btnFinalize As System.Windows.Forms.Button
     Friend WithEvents btnEnSysUpdates As System.Windows.Forms.Button
     Friend WithEvents btnDsSysUpdates As System.Windows.Forms.Button
     Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip

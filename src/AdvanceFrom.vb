@@ -78,7 +78,7 @@ Public Class AdvanceFrom
         regkey.Close()
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnCreateDbRecover_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCreateDbRecover.Click
         MsgBox("14. Now create a destination recovery database, called dbrecover and try to push data from the corrupt database to the new dbrecover database using DTS.")
     End Sub
 
@@ -105,7 +105,7 @@ Public Class AdvanceFrom
         conn.Close()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub btnFinalize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFinalize.Click
         Dim conn As New SqlConnection
         Try
             If conn.State = ConnectionState.Closed Then

@@ -25,8 +25,8 @@ Partial Class CompLevel
         Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(CompLevel))
         Me.rdo2008 = New System.Windows.Forms.RadioButton
         Me.rdo2005 = New System.Windows.Forms.RadioButton
-        Me.Button4 = New System.Windows.Forms.Button
-        Me.Button3 = New System.Windows.Forms.Button
+        Me.btnUpgrade = New System.Windows.Forms.Button
+        Me.btnClose = New System.Windows.Forms.Button
         Me.GroupBox1 = New System.Windows.Forms.GroupBox
         Me.rdo65 = New System.Windows.Forms.RadioButton
         Me.rdo70 = New System.Windows.Forms.RadioButton
@@ -59,24 +59,24 @@ Partial Class CompLevel
         Me.rdo2005.Text = " SQL Server 2005"
         Me.rdo2005.UseVisualStyleBackColor = True
         '
-        'Button4
+        'btnUpgrade
         '
-        Me.Button4.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.Button4.Location = New System.Drawing.Point(82, 88)
-        Me.Button4.Name = "Button4"
-        Me.Button4.Size = New System.Drawing.Size(87, 23)
-        Me.Button4.TabIndex = 7
-        Me.Button4.Text = "&Upgrade"
-        Me.Button4.UseVisualStyleBackColor = True
+        Me.btnUpgrade.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnUpgrade.Location = New System.Drawing.Point(82, 88)
+        Me.btnUpgrade.Name = "btnUpgrade"
+        Me.btnUpgrade.Size = New System.Drawing.Size(87, 23)
+        Me.btnUpgrade.TabIndex = 7
+        Me.btnUpgrade.Text = "&Upgrade"
+        Me.btnUpgrade.UseVisualStyleBackColor = True
         '
-        'Button3
+        'btnClose
         '
-        Me.Button3.Location = New System.Drawing.Point(172, 88)
-        Me.Button3.Name = "Button3"
-        Me.Button3.Size = New System.Drawing.Size(87, 23)
-        Me.Button3.TabIndex = 6
-        Me.Button3.Text = "C&lose"
-        Me.Button3.UseVisualStyleBackColor = True
+        Me.btnClose.Location = New System.Drawing.Point(172, 88)
+        Me.btnClose.Name = "btnClose"
+        Me.btnClose.Size = New System.Drawing.Size(87, 23)
+        Me.btnClose.TabIndex = 6
+        Me.btnClose.Text = "C&lose"
+        Me.btnClose.UseVisualStyleBackColor = True
         '
         'GroupBox1
         '
@@ -169,15 +169,15 @@ Partial Class CompLevel
         '
         'CompLevel
         '
-        Me.AcceptButton = Me.Button3
+        Me.AcceptButton = Me.btnClose
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
-        Me.CancelButton = Me.Button4
+        Me.CancelButton = Me.btnUpgrade
         Me.ClientSize = New System.Drawing.Size(261, 116)
         Me.Controls.Add(Me.Level)
         Me.Controls.Add(Me.GroupBox1)
-        Me.Controls.Add(Me.Button4)
-        Me.Controls.Add(Me.Button3)
+        Me.Controls.Add(Me.btnUpgrade)
+        Me.Controls.Add(Me.btnClose)
         Me.Controls.Add(Me.rdo2008)
         Me.Controls.Add(Me.rdo2005)
         Me.rdo2005.Checked = True
@@ -196,8 +196,8 @@ Partial Class CompLevel
     End Sub
     Friend WithEvents rdo2008 As System.Windows.Forms.RadioButton
     Friend WithEvents rdo2005 As System.Windows.Forms.RadioButton
-    Friend WithEvents Button4 As System.Windows.Forms.Button
-    Friend WithEvents Button3 As System.Windows.Forms.Button
+    Friend WithEvents btnUpgrade As System.Windows.Forms.Button
+    Friend WithEvents btnClose As System.Windows.Forms.Button
     Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
     Friend WithEvents rdo90 As System.Windows.Forms.RadioButton
     Friend WithEvents rdo80 As System.Windows.Forms.RadioButton

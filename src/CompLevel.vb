@@ -9,16 +9,16 @@ Public Class CompLevel
     Dim Con2 As String
     Dim dblevel As String
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
+    Private Sub btnClose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClose.Click
         'Simply Close the Windows
         Me.Close()
     End Sub
 
     ''' <summary>
-    ''' Button4 is also the form's CancelButton, so pressing Esc runs this update too, and Enter
+    ''' btnUpgrade is also the form's CancelButton, so pressing Esc runs this update too, and Enter
     ''' triggers Close instead.
     ''' </summary>
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button4.Click
+    Private Sub btnUpgrade_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpgrade.Click
         Dim con_Server As New SqlConnection
         Try  'Connection Opening
             If con_Server.State = ConnectionState.Closed Then

@@ -55,7 +55,7 @@ Public Class JobTests
                                For Each button As RadioButton In {Nothing, Forms.CompLevel.rdo2008, Forms.CompLevel.rdo65}
                                    If button IsNot Nothing Then button.Checked = True
                                    shown.Add(Forms.CompLevel.Level.Text)
-                                   Forms.CompLevel.Button4.PerformClick()
+                                   Forms.CompLevel.btnUpgrade.PerformClick()
                                    levels.Add(Stub.Databases("sales").Level)
                                Next
                                Forms.CompLevel.Close()
@@ -73,7 +73,7 @@ Public Class JobTests
                                Forms.AdvanceFrom.Show()
                                text = Forms.AdvanceFrom.RichTextBox1.Text
                                GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(Forms.AdvanceFrom.RichTextBox1, {key})
-                               Forms.AdvanceFrom.Button1.PerformClick()
+                               Forms.AdvanceFrom.btnCreateDbRecover.PerformClick()
                                Forms.AdvanceFrom.Close()
                            End Sub)
         Assert.Contains("15. Finalize", text)
@@ -114,7 +114,7 @@ Public Class JobTests
                                emergencyStatus = Stub.Databases("sales").Status
                                rebuildUnlocked = Forms.AdvanceFrom.btnRebuildLogFile.Enabled
                                Forms.AdvanceFrom.btnRebuildLogFile.PerformClick()
-                               Forms.AdvanceFrom.Button2.PerformClick()
+                               Forms.AdvanceFrom.btnFinalize.PerformClick()
                                Forms.AdvanceFrom.Close()
                            End Sub)
         Assert.Equal(32768, emergencyStatus)
@@ -134,7 +134,7 @@ Public Class JobTests
                                Forms.Form1.txtDBName.Text = "sales"
                                Forms.AdvanceFrom.Show()
                                locked.Add(Not Forms.AdvanceFrom.btnEmergency.Enabled)
-                               Forms.AdvanceFrom.Button2.PerformClick()
+                               Forms.AdvanceFrom.btnFinalize.PerformClick()
                                Forms.AdvanceFrom.btnEnSysUpdates.PerformClick()
                                Forms.AdvanceFrom.btnDsSysUpdates.PerformClick()
                                Forms.AdvanceFrom.btnEmergency.PerformClick()
@@ -152,7 +152,7 @@ Public Class JobTests
         Dim texts = Ui.Run(Sub()
                                Forms.Form1.txtDBName.Text = ""
                                Forms.CompLevel.Show()
-                               Forms.CompLevel.Button4.PerformClick()
+                               Forms.CompLevel.btnUpgrade.PerformClick()
                                Forms.CompLevel.Close()
                                Forms.Form1.txtDBName.Text = "nosuch"
                                Forms.AdvanceFrom.Show()
