@@ -10,7 +10,7 @@ Public Class AdvanceFrom
     Dim regkey As RegistryKey
     Dim con1 As String
     Dim con2 As String
-    Dim flag As Boolean
+    Dim catalogUpdatesDisabled As Boolean
 
     ''' <summary>
     ''' Swallows every typed key so the instructions cannot be edited.
@@ -69,7 +69,7 @@ Public Class AdvanceFrom
     ''' leave con1 or con2 as Nothing.
     ''' </summary>
     Private Sub AdvanceFrom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        flag = False
+        catalogUpdatesDisabled = False
         My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor").Close()
         regkey = Registry.CurrentUser
         regkey = regkey.OpenSubKey("Software\SampleVendor\", True)
@@ -144,8 +144,8 @@ Public Class AdvanceFrom
     End Sub
 
     Private Sub btnDsSysUpdates_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDsSysUpdates.Click
-        If flag = True Then
-            flag = False
+        If catalogUpdatesDisabled = True Then
+            catalogUpdatesDisabled = False
         End If
         Dim conn As New SqlConnection
         Try
@@ -158,7 +158,7 @@ Public Class AdvanceFrom
             cmd.ExecuteNonQuery()
             MsgBox("system catalogs updates disabled.")
             btnRebuildLogFile.Enabled = False
-            flag = True
+            catalogUpdatesDisabled = True
         Catch ex As Exception
             MsgBox(ex.Message)
         End Try

@@ -81,16 +81,16 @@ Public Class CompLevel
         rdo100.Checked = True
     End Sub
 
-    Private Sub rdo60_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdo60.CheckedChanged, rdo70.CheckedChanged, rdo80.CheckedChanged, rdo90.CheckedChanged, rdo100.CheckedChanged 'Checking the Checked Radio button Text
-        DBNAME(GroupBox1)
+    Private Sub rdoLevel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rdo60.CheckedChanged, rdo70.CheckedChanged, rdo80.CheckedChanged, rdo90.CheckedChanged, rdo100.CheckedChanged 'Checking the Checked Radio button Text
+        ReadCheckedLevel(GroupBox1)
         Level.Text = dblevel
     End Sub
-    Public Sub DBNAME(ByVal root As Control)
+    Public Sub ReadCheckedLevel(ByVal root As Control)
         For Each ctl As Control In root.Controls
             ' Every child of root must be a RadioButton, or this conversion throws; GroupBox1
             ' holds only radio buttons.
             Dim obj As RadioButton = ctl
-            DBNAME(ctl)
+            ReadCheckedLevel(ctl)
             If obj.Checked = True Then 'Checking the Radio Button Seleted or Not
                 Try
                     ' If more than one button were checked, the last one visited would win.
