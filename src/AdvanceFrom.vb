@@ -71,10 +71,9 @@ Public Class AdvanceFrom
     Private Sub AdvanceFrom_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         catalogUpdatesDisabled = False
         My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor").Close()
-        regkey = Registry.CurrentUser
-        regkey = regkey.OpenSubKey("Software\SampleVendor\", True)
-        con1 = CStr(regkey.GetValue("ConString1"))
-        con2 = CStr(regkey.GetValue("ConString2"))
+        regkey = Registry.CurrentUser.OpenSubKey("Software\SampleVendor\", True)
+        con1 = regkey.GetValue("ConString1")
+        con2 = regkey.GetValue("ConString2")
         regkey.Close()
     End Sub
 

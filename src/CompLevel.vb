@@ -53,8 +53,7 @@ Public Class CompLevel
         ' dialog.
         My.Computer.Registry.CurrentUser.CreateSubKey("Software\SampleVendor").Close()
 
-        Dim tempkey As Microsoft.Win32.RegistryKey = Registry.CurrentUser
-        regkey = tempkey.OpenSubKey("Software\SampleVendor\", True)
+        regkey = Registry.CurrentUser.OpenSubKey("Software\SampleVendor\", True)
 
         'Serversetting
         Con1 = regkey.GetValue("ConString1") 'reading Constring1 from the registry - sql server is running at different port no
